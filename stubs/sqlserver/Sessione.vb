@@ -46,7 +46,7 @@ Friend Class Sessione
 
     Public Sub CreaDatabase(ByVal Nome As String, ByVal Dati As Dictionary(Of String, String), ByVal Log As Dictionary(Of String, String))
         Dim db As Database = DbPredefinito(Nome)
-        If Databases.ContainsKey(Nome) Then NuovoDb(db)
+        NomeLibero(Nome)
         If Dati IsNot Nothing Then
             If Dati.ContainsKey("NAME") Then db.NomeDati = Dati("NAME")
             If Dati.ContainsKey("FILENAME") Then db.FileDati = Dati("FILENAME")
@@ -194,13 +194,12 @@ Friend Class Sessione
                 For Each f As String In file
                     If Not IO.File.Exists(f) Then Throw New ErroreSql(5120, 16, "Unable to open the physical file """ & f & """. Operating system error 2: ""2(The system cannot find the file specified.)"".")
                 Next
-                If Databases.ContainsKey(Arg("@dbname")) Then NuovoDb(New Database With {.Nome = Arg("@dbname")})
                 NuovoDb(Database.Carica(Arg("@dbname"), file(0), file(1)))
             Case "sp_detach_db"
                 Databases.Remove(CercaDb(Arg("@dbname"), 15010, 16, MANCA).Nome)
             Case "sp_renamedb"
                 Dim db As Database = CercaDb(Arg("@dbname"), 15010, 16, MANCA)
-                If Databases.ContainsKey(Arg("@newname")) Then NuovoDb(New Database With {.Nome = Arg("@newname")})
+                NomeLibero(Arg("@newname"))
                 Databases.Remove(db.Nome)
                 db.Nome = Arg("@newname")
                 NuovoDb(db)

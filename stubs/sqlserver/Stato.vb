@@ -176,10 +176,15 @@ Friend Module Server
         Throw New ErroreSql(15007, 16, "'" & Nome & "' is not a valid login or you do not have permission.")
     End Function
 
-    Public Sub NuovoDb(ByVal db As Database)
-        If Databases.ContainsKey(db.Nome) Then
-            Throw New ErroreSql(1801, 16, "Database '" & db.Nome & "' already exists. Choose a different database name.")
+    'Un nome già preso dà 1801
+    Public Sub NomeLibero(ByVal Nome As String)
+        If Databases.ContainsKey(Nome) Then
+            Throw New ErroreSql(1801, 16, "Database '" & Nome & "' already exists. Choose a different database name.")
         End If
+    End Sub
+
+    Public Sub NuovoDb(ByVal db As Database)
+        NomeLibero(db.Nome)
         Databases(db.Nome) = db
     End Sub
 
