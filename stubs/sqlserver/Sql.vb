@@ -159,10 +159,14 @@ Friend Class Analizzatore
         If Not Simbolo(Testo) Then Throw Errore()
     End Sub
 
+    'Il testo del token, che deve essere del tipo dato
+    Private Function Prossimo(ByVal Tipo As TipoToken) As String
+        If Corrente.Tipo <> Tipo Then Throw Errore()
+        Return TestoToken()
+    End Function
+
     Private Function Identificatore() As String
-        If Corrente.Tipo <> TipoToken.Parola Then Throw Errore()
-        i += 1
-        Return mToken(i - 1).Testo
+        Return Prossimo(TipoToken.Parola)
     End Function
 
     'Nome in più parti, come sys.databases o [dbo].[blocchi]
@@ -175,9 +179,7 @@ Friend Class Analizzatore
     End Function
 
     Private Function Variabile() As String
-        If Corrente.Tipo <> TipoToken.Variabile Then Throw Errore()
-        i += 1
-        Return mToken(i - 1).Testo
+        Return Prossimo(TipoToken.Variabile)
     End Function
 
     Private Function InizioIstruzione() As Boolean
@@ -304,9 +306,7 @@ Friend Class Analizzatore
             Richiedi("WITH")
             Richiedi("PASSWORD")
             RichiediSimbolo("=")
-            If Corrente.Tipo <> TipoToken.Stringa Then Throw Errore()
-            Dim password As String = Corrente.Testo
-            i += 1
+            Dim password As String = Prossimo(TipoToken.Stringa)
             'Le altre opzioni (CHECK_POLICY, DEFAULT_DATABASE, ...) sono lette e ignorate
             While Simbolo(",")
                 Identificatore()
