@@ -20,19 +20,28 @@ Friend Module Ambiente
         Return c
     End Function
 
-    Public Sub Esegui(ByVal Testo As String, Optional ByVal Connessione As String = AMMINISTRATORE)
+    'Un comando sulla connessione; i valori arrivano come parametri @p0, @p1, ...
+    Private Function Comando(ByVal cn As SqlConnection, ByVal Testo As String, ByVal Valori As Object()) As SqlCommand
+        Dim sc As New SqlCommand(Testo, cn)
+        For k As Integer = 0 To Valori.Length - 1
+            sc.Parameters.AddWithValue("@p" & k, Valori(k))
+        Next
+        Return sc
+    End Function
+
+    Public Sub Esegui(ByVal Testo As String, ByVal Connessione As String, ByVal ParamArray Valori As Object())
         Using cn As New SqlConnection(Connessione)
             cn.Open()
-            Call New SqlCommand(Testo, cn).ExecuteNonQuery()
+            Comando(cn, Testo, Valori).ExecuteNonQuery()
         End Using
     End Sub
 
     'La prima colonna di ogni riga
-    Public Function Elenco(ByVal Testo As String, Optional ByVal Connessione As String = AMMINISTRATORE) As List(Of String)
+    Public Function Elenco(ByVal Testo As String, ByVal Connessione As String, ByVal ParamArray Valori As Object()) As List(Of String)
         Dim l As New List(Of String)
         Using cn As New SqlConnection(Connessione)
             cn.Open()
-            Using dr As SqlDataReader = New SqlCommand(Testo, cn).ExecuteReader()
+            Using dr As SqlDataReader = Comando(cn, Testo, Valori).ExecuteReader()
                 While dr.Read()
                     l.Add(dr.GetValue(0).ToString)
                 End While
@@ -42,17 +51,21 @@ Friend Module Ambiente
     End Function
 
     Public Function Databases() As List(Of String)
-        Return Elenco("SELECT name FROM sys.databases")
+        Return Elenco("SELECT name FROM sys.databases", AMMINISTRATORE)
     End Function
 
+    'CREATE DATABASE non prende variabili: il comando si compone con QUOTENAME dai parametri
     Public Sub CreaDb(ByVal Nome As String, ByVal Cartella As String)
-        Esegui("CREATE DATABASE [" & Nome & "] ON PRIMARY (NAME = N'" & Nome & "', FILENAME = N'" & IO.Path.Combine(Cartella, Nome & ".mdf") &
-               "') LOG ON (NAME = N'" & Nome & "_log', FILENAME = N'" & IO.Path.Combine(Cartella, Nome & "_log.ldf") & "')")
+        Esegui("DECLARE @c nvarchar(max)" & vbLf &
+               "SET @c = N'CREATE DATABASE ' + QUOTENAME(@p0) + N' ON PRIMARY (NAME = ' + QUOTENAME(@p0) + N', FILENAME = N' + QUOTENAME(@p1, '''') + " &
+               "N') LOG ON (NAME = ' + QUOTENAME(@p0 + N'_log') + N', FILENAME = N' + QUOTENAME(@p2, '''') + N')'" & vbLf &
+               "EXEC (@c)", AMMINISTRATORE, Nome, IO.Path.Combine(Cartella, Nome & ".mdf"), IO.Path.Combine(Cartella, Nome & "_log.ldf"))
     End Sub
 
     Public Sub EliminaDb(ByVal ParamArray Nomi As String())
         For Each n As String In Nomi
-            Esegui("IF EXISTS (SELECT name FROM sys.databases WHERE name = N'" & n & "') DROP DATABASE [" & n & "]")
+            Dim c As New cConfigDB With {.ConnectionString = AMMINISTRATORE}
+            Assert.True(c.EliminaDb(n), c.ExMessage)
         Next
     End Sub
 

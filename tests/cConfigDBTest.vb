@@ -58,7 +58,7 @@ Public Class cConfigDBTest
             Dim c As New cConfigDB With {.ConnectionString = AMMINISTRATORE & ";Initial Catalog=Rin2"}
             Assert.True(c.NomiFile())
             Assert.Equal(IO.Path.Combine(mCartella, "Rin1.mdf"), c.FileData)
-            Assert.Equal("MULTI_USER", Elenco("SELECT user_access_desc FROM sys.databases WHERE name = N'Rin2'")(0))
+            Assert.Equal("MULTI_USER", Elenco("SELECT user_access_desc FROM sys.databases WHERE name = @p0", AMMINISTRATORE, "Rin2")(0))
 
             Assert.False(mConf.RinominaDb("Rin1", "Rin3"))
             Assert.Contains("The database 'Rin1' does not exist", mConf.ExMessage)
@@ -72,9 +72,9 @@ Public Class cConfigDBTest
         CreaDb("Utenti1", mCartella)
         Try
             Assert.True(mConf.SetSingleUser("Utenti1"))
-            Assert.Equal("SINGLE_USER", Elenco("SELECT user_access_desc FROM sys.databases WHERE name = N'Utenti1'")(0))
+            Assert.Equal("SINGLE_USER", Elenco("SELECT user_access_desc FROM sys.databases WHERE name = @p0", AMMINISTRATORE, "Utenti1")(0))
             Assert.True(mConf.SetMultiUser("Utenti1"))
-            Assert.Equal("MULTI_USER", Elenco("SELECT user_access_desc FROM sys.databases WHERE name = N'Utenti1'")(0))
+            Assert.Equal("MULTI_USER", Elenco("SELECT user_access_desc FROM sys.databases WHERE name = @p0", AMMINISTRATORE, "Utenti1")(0))
 
             Assert.False(mConf.SetSingleUser("NonCe"))
             Assert.Contains("'NonCe'", mConf.ExMessage)

@@ -24,8 +24,8 @@ Public Class cInstallDBTest
             Assert.Contains(o, oggetti)
         Next
         'dbuser legge blocchi come fa fDimData.ProvaCollegamento
-        Assert.Empty(Elenco("select * from blocchi where TempoInizio>'" & Now.ToString("yyyy-dd-MM HH:mm:ss") & "'",
-                            "Data Source=.\" & ISTANZA & ";Initial Catalog=CEAMTF;User ID=dbuser;Password=<password>"))
+        Assert.Empty(Elenco("select * from blocchi where TempoInizio > @p0",
+                            "Data Source=.\" & ISTANZA & ";Initial Catalog=CEAMTF;User ID=dbuser;Password=<password>", Now.ToString("yyyy-MM-dd HH:mm:ss")))
         'La barra è chiusa alla fine
         Assert.Empty(Application.OpenForms.OfType(Of fBar))
     End Sub
@@ -39,7 +39,7 @@ Public Class cInstallDBTest
         Assert.Equal(IO.Path.Combine(mCartella, "CEAMTF.mdf"), FileDi("CEAMTF_250101120000")(0))
 
         'Senza Archivio, ma con CEAMTF.mdf ancora dell'archivio: di nuovo nomi con la data
-        Assert.True(New cConfigDB With {.ConnectionString = AMMINISTRATORE}.EliminaDb("CEAMTF"))
+        EliminaDb("CEAMTF")
         Assert.True(mInst.InstallDBDati(False, mCartella, False), mInst.ExMessage)
         Assert.Matches("CEAMTF_\d{12}\.mdf$", FileDi("CEAMTF")(0))
     End Sub
