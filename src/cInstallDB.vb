@@ -152,6 +152,7 @@ Public Class cInstallDB : Implements ILanguage
         Barra.LabelAv = Testo
         Barra.ProgressValue += 1
         Barra.Refresh()
+        Application.DoEvents()
     End Sub
 
     Public Sub UpdateLanguage(ByVal Lang As cLanguage) Implements ClassiBase.ILanguage.UpdateLanguage

@@ -23,7 +23,7 @@ Public Class fDimData
     Private mPulsanti As String
 
     ''' <summary>
-    ''' Starts True and becomes False when CaricaDati does not find the data database.
+    ''' Set by CaricaDati: True when it finds the data database, False when it does not.
     ''' </summary>
     Private mExDati As Boolean = True
 
@@ -76,6 +76,7 @@ Public Class fDimData
         ' A positive value is the size, zero means the database was not found, and a negative
         ' value means the read failed and ExMessage holds the reason.
         If i > 0 Then
+            mExDati = True
             ldim.Text = i.ToString & "KB"
             ' The percentage and bar are filled only for the instance named sqlexpress, compared
             ' case-insensitively. Other instances show the size only.

@@ -119,6 +119,19 @@ Public Class fDimDataTest
     End Sub
 
     <Fact>
+    Public Sub NuovoEliminaPoiNuovoArchivia_DatabaseAppenaCreato()
+        CreaConfigurazione(mCartella)
+        Apri()
+        'Senza CEAMTF nessuna domanda: il database si crea
+        Assert.Empty(Clic("bNuovoElimina"))
+        Assert.Contains("CEAMTF", Databases())
+        'Ora CEAMTF c'è: si chiede e si archivia
+        Assert.Equal({"Il Database sarà archiviato. Continuare?"}, Clic("bNuovoArchivia"))
+        Assert.Matches("^CEAMTF_\d{12}$", Archivi.Items.Cast(Of String).Single)
+        Assert.Contains("CEAMTF", Databases())
+    End Sub
+
+    <Fact>
     Public Sub NuovoElimina_CartellaMancante_NonToccaNulla()
         CreaDb("CEAMTF", mCartella)
         Apri()
