@@ -89,11 +89,12 @@ Public Class cConfigDB : Implements ILanguage
 
         Modificato = False
         Dim sc As New ServiceProcess.ServiceController
+        Dim sv As Microsoft.SqlServer.Management.Smo.Server = Nothing
 
         Try
             ' SMO connects with the caller's Windows credentials, so the process account needs
             ' rights to change server settings.
-            Dim sv As New Microsoft.SqlServer.Management.Smo.Server(NomeIstanza)
+            sv = New Microsoft.SqlServer.Management.Smo.Server(NomeIstanza)
             sv.ConnectionContext.Connect()
 
             If LoginMode = LOGIN_MODE.LM_INTEGRATED Then
@@ -133,6 +134,8 @@ Public Class cConfigDB : Implements ILanguage
         Catch ex As Exception
             ExitValue = False
             mExMessage = ex.Message
+            ' When reading or changing the login mode fails, the SMO connection opened above is closed here too.
+            If sv IsNot Nothing Then sv.ConnectionContext.Disconnect()
         Finally
             sc.Dispose()
         End Try
