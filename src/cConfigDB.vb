@@ -85,8 +85,6 @@ Public Class cConfigDB : Implements ILanguage
         Dim ExitValue As Boolean = True
         Dim Modificato As Boolean
 
-        Dim TimeoutArresto As Integer = 0
-
         Modificato = False
         Dim sc As New ServiceProcess.ServiceController
         Dim sv As Microsoft.SqlServer.Management.Smo.Server = Nothing
@@ -185,7 +183,6 @@ Public Class cConfigDB : Implements ILanguage
     'Avvia il servizio specificato. NomeServizio = "MSSQL$SQLEXPRESS"
     Public Function AvviaServizio(ByVal NomeServizio As String) As Boolean
         Dim ExitValue As Boolean = True
-        Dim TimeoutAvvio As Integer = 0
 
         Dim sc As New ServiceProcess.ServiceController
         Try
@@ -206,7 +203,6 @@ Public Class cConfigDB : Implements ILanguage
     End Function
     Public Function ArrestaServizio(ByVal NomeServizio As String) As Boolean
         Dim ExitValue As Boolean = True
-        Dim TimeoutArresto As Integer = 0
         Dim sc As New ServiceProcess.ServiceController
         Try
             sc.ServiceName = NomeServizio
