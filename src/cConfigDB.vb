@@ -769,12 +769,10 @@ Public Class cDbScript
         Dim TestoScript As String
 
         Try
-            Dim ExitValue As Boolean = True
             ' ReadAllText detects the encoding from a byte order mark and otherwise reads UTF-8. A
             ' missing or unreadable file returns False with ExMessage set.
             TestoScript = My.Computer.FileSystem.ReadAllText(NomeFile)
-            ExitValue = EseguiScript(TestoScript)
-            EseguiScriptDaFile = ExitValue
+            Return EseguiScript(TestoScript)
         Catch ex As Exception
             mExMessage = ex.Message
             Return False
