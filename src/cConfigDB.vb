@@ -24,7 +24,7 @@ Public Class cConfigDB : Implements ILanguage
     ''' </summary>
     Private mExMessage As String
 
-    Private MyList As New List(Of String)
+    Private mStringheDescrizione As New List(Of String)
 
     'Questi due nomi di file, saranno restituiti dopo aver effettuato la ricerca
     'sulle proprietà del database
@@ -65,7 +65,7 @@ Public Class cConfigDB : Implements ILanguage
     'Una volta effettuata la ListaServer() o ListServizi, il risultato sarà in questa proprietà
     Public ReadOnly Property StringheDescrizione() As List(Of String)
         Get
-            Return MyList
+            Return mStringheDescrizione
         End Get
     End Property
 
@@ -152,9 +152,9 @@ Public Class cConfigDB : Implements ILanguage
             ' ListaServer and ListaServizi share this list and clear it first, so
             ' StringheDescrizione holds only the latest listing. After an exception it may be
             ' partial.
-            MyList.Clear()
+            mStringheDescrizione.Clear()
             For Each srv In mc.ServerInstances
-                MyList.Add(srv.Name)
+                mStringheDescrizione.Add(srv.Name)
             Next
         Catch ex As Exception
             ExitValue = False
@@ -169,9 +169,9 @@ Public Class cConfigDB : Implements ILanguage
         Try
             Dim mc As New Microsoft.SqlServer.Management.Smo.Wmi.ManagedComputer
             Dim srv As Microsoft.SqlServer.Management.Smo.Wmi.Service
-            MyList.Clear()
+            mStringheDescrizione.Clear()
             For Each srv In mc.Services
-                MyList.Add(srv.Name)
+                mStringheDescrizione.Add(srv.Name)
             Next
         Catch ex As Exception
             ExitValue = False
